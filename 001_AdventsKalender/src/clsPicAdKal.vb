@@ -218,7 +218,7 @@ Partial Public Class clsPicAdKal
         ' A missing or unreadable cover file leaves the control without a background image.
         Try
             'Paint background
-            Me.Image = Image.FromFile(strFrontPath)
+            Me.Image = Image.FromStream(IO.File.OpenRead(strFrontPath))
         Catch
         End Try
 
@@ -346,8 +346,9 @@ Partial Public Class clsPicAdKal
 
                 For Each strFileOldFolder In My.Computer.FileSystem.GetFiles(strOldFolder)
                     ' Option Compare Text makes this match ignore case, so ztitle.jpg also keeps
-                    ' its name.
-                    If strFileOldFolder = strOldFolder & "\ZTitle.jpg" Then
+                    ' its name. The name alone is compared, as GetFiles joins with the platform's
+                    ' separator.
+                    If IO.Path.GetFileName(strFileOldFolder) = "ZTitle.jpg" Then
                         My.Computer.FileSystem.CopyFile(strFileOldFolder, _
                                                         strFileEigen & "\ZTitle.jpg", True)
                     Else

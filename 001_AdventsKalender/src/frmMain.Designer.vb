@@ -12,6 +12,43 @@ Partial Class frmMain
 
 #Region " Vom Windows Form Designer generierter Code "
 
+    Public Sub New()
+        MyBase.New()
+
+        ' Dieser Aufruf ist für den Windows Form-Designer erforderlich.
+        InitializeComponent()
+
+        ' Exceptions on the UI thread end in CatchThreadExeption's message.
+        CTE = New CatchThreadExeption
+        AddHandler Application.ThreadException, AddressOf CTE.CatchThreadException
+
+        AddHandler MenuItemBeenden.Click, AddressOf CloseForm
+        AddHandler MenuItemNew.Click, AddressOf Neustart
+        AddHandler MenuItemCalenderSetBack.Click, AddressOf FileSetBackMe
+        AddHandler MenuItemMusicOnOff.Click, AddressOf PicBoxWaveOn
+        AddHandler MenuItemMusicStop.Click, AddressOf Musik_Stop
+        AddHandler MenuItemTest.Click, AddressOf TestZeit
+        AddHandler MenuItemDeutsch.Click, AddressOf Deutsch
+        AddHandler MenuItemEnglisch.Click, AddressOf Englisch
+        AddHandler MenuItemGiftFolderCreate.Click, AddressOf Verschenken
+        AddHandler MenuItemGiftFolderImport.Click, AddressOf GiftDirImport
+        AddHandler MenuItemGiftFolderLoad.Click, AddressOf PictureGiftDir
+        AddHandler MenuItemOwnPicsCreate.Click, AddressOf PictureSearch
+        AddHandler MenuItemOwnPicsLoad.Click, AddressOf PictureEigene
+        AddHandler MenuItemOwnMusicCreate.Click, AddressOf WaveSearch
+        AddHandler MenuItemOwnMusicLoad.Click, AddressOf EigeneMusikLaden
+        AddHandler MenuItemMusicTitleChange.Click, AddressOf Mein_Title_wechseln
+        AddHandler ListBoxMeineMusikWahl.Click, AddressOf Meine_Musik_gewählt
+        AddHandler MenuItemSemPicsLoad.Click, AddressOf PictureNorsania
+        AddHandler MenuItemSemMusicLoad.Click, AddressOf NorsaniaMusikLaden
+        AddHandler MenuItemSemMusicTitleChange.Click, AddressOf Norsania_Title_wechseln
+        AddHandler ListBoxNorsaniaMusikWahl.Click, AddressOf Norsania_Musik_gewählt
+        AddHandler MenuItemSemHome.Click, AddressOf Norsania_Home
+        AddHandler MenuItemSemInfo.Click, AddressOf Info
+        AddHandler Closing, AddressOf frmMain_Closing
+        AddHandler Shown, AddressOf frmMain_Shown
+    End Sub
+
     ' HINWEIS: Die folgende Prozedur ist für den Windows Form Designer erforderlich.
     ' Das Bearbeiten ist mit dem Windows Form Designer möglich.  
     ' Das Bearbeiten mit dem Code-Editor ist nicht möglich.    

@@ -23,7 +23,7 @@ Public Class frmMain
     ''' This field is a separate instance. Other methods use the default instance Wartefenster,
     ''' which is a different window object.
     ''' </summary>
-    Private frmWartefenster As Wartefenster
+    Private frmWartefenster As New Wartefenster
 
     ''' <summary>
     ''' Startup order matters. The language must be known before the year check and the wait texts,
@@ -2175,6 +2175,18 @@ Public Class frmMain
         End Try
     End Sub
 
+
+    ''' <summary>
+    ''' The door control comes after startup, as it reads the folders and the picture level that
+    ''' startup sets.
+    ''' </summary>
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        MyApplication_Startup1()
+        MenuItemInitialize()
+        PicAdKal = New clsPicAdKal
+        Controls.Add(PicAdKal)
+        PicAdKal.m_isOpen = clsDoorIsOpen.FileInitArray
+    End Sub
 
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Closes the wait window left open by startup when no download ran.

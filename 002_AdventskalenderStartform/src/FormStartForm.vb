@@ -18,7 +18,7 @@ Public Class FormStartForm
         End Try
     End Function
 
-    Private Sub Button1_Click(sender As Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles Button1.Click
         Me.Dispose()
     End Sub
 

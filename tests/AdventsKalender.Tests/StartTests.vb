@@ -1,0 +1,66 @@
+''' <summary>
+''' The two programs started as processes under Mono, each with a HOME of its own, where Mono keeps
+''' the registry. The dialogs are answered with xdotool; Mono names a button's window after its text.
+''' </summary>
+Public Class StartTests
+    Private ReadOnly Home As String = Path.Combine(Path.GetTempPath(), "home-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Bin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
+    Private ReadOnly Registry As String = Path.Combine(Home, ".mono/registry/CurrentUser/software/norsania/adventskalender")
+
+    Private Function Starten(exe As String, Optional startpath As String = Nothing) As Process
+        If Directory.Exists(Home) Then Directory.Delete(Home, True)
+        Directory.CreateDirectory(Home)
+        If startpath IsNot Nothing Then
+            ' As the installer leaves it.
+            Directory.CreateDirectory(Registry)
+            File.WriteAllText(Registry & "/values.xml", "<values><value name=""Startpath"" type=""string"">" & startpath & "</value></values>")
+        End If
+        Dim info As New ProcessStartInfo("mono", """" & Bin & exe & """") With {.UseShellExecute = False, .WorkingDirectory = Home}
+        info.EnvironmentVariables("HOME") = Home
+        info.EnvironmentVariables("MONO_IOMAP") = "all"
+        Return Process.Start(info)
+    End Function
+
+    Private Shared Sub Klick(name As String)
+        Using x = Process.Start("timeout", "60 xdotool search --sync --onlyvisible --name ""^" & name & "$"" mousemove --window %1 5 5 click 1")
+            x.WaitForExit()
+            Assert.Equal(0, x.ExitCode)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Calendar_start_ends_at_the_registration_error_or_after_the_language_at_the_year_check()
+        ' No Startpath: the registration-error message, then the end.
+        Using p = Starten("AdventsKalender.exe")
+            Klick("OK")
+            Assert.True(p.WaitForExit(30000))
+        End Using
+        Assert.False(Directory.Exists(Registry))
+        ' Startpath and no language: the language dialog, then the calendar-year message, then the end.
+        Using p = Starten("AdventsKalender.exe", Bin)
+            Klick("English")
+            Klick("OK")
+            Assert.True(p.WaitForExit(30000))
+        End Using
+        Assert.Matches("name=""Sprachwahl""\s+type=""string"">E<", File.ReadAllText(Registry & "/values.xml"))
+        Directory.Delete(Home, True)
+    End Sub
+
+    <Fact>
+    Public Sub Launcher_starts_the_calendar_and_closes_or_stays_until_Button1()
+        Using p = Starten("AdventskalenderStartform.exe", Bin)
+            Assert.True(p.WaitForExit(30000))
+            ' The calendar it started asks for its language, then ends at the calendar-year check.
+            Klick("Deutsch")
+            Klick("OK")
+        End Using
+        Assert.Matches("name=""Sprachwahl""\s+type=""string"">D<", File.ReadAllText(Registry & "/values.xml"))
+        Using p = Starten("AdventskalenderStartform.exe")
+            Assert.False(p.WaitForExit(3000))
+            Klick("Button1")
+            Assert.True(p.WaitForExit(30000))
+        End Using
+        Directory.Delete(Home, True)
+    End Sub
+
+End Class
