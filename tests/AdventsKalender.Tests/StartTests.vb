@@ -7,13 +7,14 @@ Public Class StartTests
     Private ReadOnly Bin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
     Private ReadOnly Registry As String = Path.Combine(Home, ".mono/registry/CurrentUser/software/norsania/adventskalender")
 
-    Private Function Starten(exe As String, Optional startpath As String = Nothing) As Process
+    Private Function Starten(exe As String, Optional startpath As String = Nothing, Optional widmung As Integer = 0) As Process
         If Directory.Exists(Home) Then Directory.Delete(Home, True)
         Directory.CreateDirectory(Home)
         If startpath IsNot Nothing Then
             ' As the installer leaves it.
             Directory.CreateDirectory(Registry)
-            File.WriteAllText(Registry & "/values.xml", "<values><value name=""Startpath"" type=""string"">" & startpath & "</value></values>")
+            File.WriteAllText(Registry & "/values.xml", "<values><value name=""Startpath"" type=""string"">" & startpath &
+                              "</value><value name=""Widmung"" type=""int"">" & widmung & "</value></values>")
         End If
         Dim info As New ProcessStartInfo("mono", """" & Bin & exe & """") With {.UseShellExecute = False, .WorkingDirectory = Home}
         info.EnvironmentVariables("HOME") = Home
@@ -36,8 +37,10 @@ Public Class StartTests
             Assert.True(p.WaitForExit(30000))
         End Using
         Assert.False(Directory.Exists(Registry))
-        ' Startpath and no language: the language dialog, then the calendar-year message, then the end.
-        Using p = Starten("AdventsKalender.exe", Bin)
+        ' Startpath, a dedication and no language: the dedication, the language dialog, then the
+        ' calendar-year message, then the end.
+        Using p = Starten("AdventsKalender.exe", Bin, widmung:=1)
+            Klick("OK")
             Klick("English")
             Klick("OK")
             Assert.True(p.WaitForExit(30000))
