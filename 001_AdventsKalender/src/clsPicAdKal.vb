@@ -103,6 +103,10 @@ Partial Public Class clsPicAdKal
                     strFrontPath = PictureDirectoryEigen &
                         "\" & My.MySettings.Default.FrontPictureEigen
 
+                ElseIf IO.File.Exists(PictureDirectoryEigen & My.MySettings.Default.FrontPictureEigenErsatz) Then
+
+                    strFrontPath = PictureDirectoryEigen & My.MySettings.Default.FrontPictureEigenErsatz
+
                 Else
 
                     strFrontPath = PictureDirectoryNorsania &

@@ -598,6 +598,7 @@ Public Class frmMain
             .Show()
             .Refresh()
         End With
+        Application.DoEvents()
         Thread.Sleep(P)
 
         ' The extra increment inside the loop makes each pass add 2 pixels. 134 to 182 takes 25
@@ -619,6 +620,7 @@ Public Class frmMain
         End Select
 
         SemRegHinweis.Label2.Visible = True
+        Application.DoEvents()
         Thread.Sleep(P1)
         For i = H1 To H3
             Thread.Sleep(S)
@@ -635,6 +637,7 @@ Public Class frmMain
                 SemRegHinweis.Label3.Text = lab3b
         End Select
         SemRegHinweis.Label3.Visible = True
+        Application.DoEvents()
 
         Thread.Sleep(P1)
         For i = H1 To H4
@@ -654,6 +657,7 @@ Public Class frmMain
         End Select
         SemRegHinweis.Label4.Visible = True
         SemRegHinweis.Refresh()
+        Application.DoEvents()
 
         Thread.Sleep(P + 800)
         With SemRegHinweis
@@ -897,6 +901,7 @@ Public Class frmMain
         PicAdKal.m_isOpen = clsDoorIsOpen.FileInitArray
         My.MySettings.Default.Trialday = 0
         My.MySettings.Default.Save()
+        Wartefenster.Close()
     End Sub  'FileSetBackMe
 
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
@@ -2103,6 +2108,7 @@ Public Class frmMain
         End With
         'Overwrite old Pics with Giftfolder Pics
 
+        intPictureSicherungGewählt = 2
         FileSetBackMe(sender, e)
         'change the MenuItems
         With MenuItemGiftFolderLoad

@@ -56,12 +56,14 @@ Public Class MenueTests
             Dim before = form.PicAdKal
             before.m_isOpen(1) = True
             clsDoorIsOpen.FileChangingBoolean(before.m_isOpen)
+            Dim wait = AdventsKalender.My.MyProject.Forms.Wartefenster
             form.MenuItemCalenderSetBack.PerformClick()
             Assert.True(before.IsDisposed)
             Assert.Contains(form.PicAdKal, form.Controls.Cast(Of Control))
             Assert.DoesNotContain(True, form.PicAdKal.m_isOpen)
             Assert.DoesNotContain(True, clsDoorIsOpen.FileInitArray)
-            Assert.Equal(msg11a, AdventsKalender.My.MyProject.Forms.Wartefenster.Label1.Text)
+            Assert.Equal(msg11a, wait.Label1.Text)
+            Assert.True(wait.IsDisposed)
         End Using
     End Sub
 
@@ -124,7 +126,7 @@ Public Class MenueTests
             Dim pic As New clsPicAdKal
             Assert.False(Directory.Exists(neu))
             Assert.Equal(25, Directory.GetFiles(PictureDirectoryEigen).Length)
-            Assert.True(File.Exists(PictureDirectoryEigen & "/ZTitle.jpg"))
+            Assert.True(Gleich(Color.Gold, CType(pic.Image, Bitmap)))
         End Using
     End Sub
 
@@ -151,6 +153,12 @@ Public Class MenueTests
             Assert.Equal("a.wav", Settings.Default.MusikDateiEigen)
         End Using
     End Sub
+
+    ''' <summary>Whether the picture's middle has the colour, within what JPEG changes.</summary>
+    Private Shared Function Gleich(colour As Color, picture As Bitmap) As Boolean
+        Dim c = picture.GetPixel(picture.Width \ 2, picture.Height \ 2)
+        Return Math.Abs(CInt(c.R) - colour.R) + Math.Abs(CInt(c.G) - colour.G) + Math.Abs(CInt(c.B) - colour.B) < 30
+    End Function
 
     ''' <summary>The title list holds the folder's titles with the current one chosen; a click on another chooses it.</summary>
     Private Shared Sub Wechseln(list As ListBox, current As String, other As String)
@@ -197,7 +205,7 @@ Public Class MenueTests
             form.MenuItemGiftFolderCreate.PerformClick()
             Assert.Equal({"Geschenkordner erstellen: "}, k.Seen)
 
-            Dim chosen = Kalender.Bilder(k.Root & "Fotos", 24)
+            Dim chosen = Kalender.Bilder(k.Root & "Fotos", 24).Select(Function(f) Kalender.Bild(f, Color.Red)).ToArray()
             Dim front = Kalender.Bild(k.Root & "Titel.jpg", Color.Gold)
             Dim song = k.Root & "Lied.wav"
             File.WriteAllBytes(song, {3})
@@ -220,6 +228,9 @@ Public Class MenueTests
             Assert.Equal(26, Directory.GetFiles(k.Root & Settings.Default.ImportNewDirName).Length)
             Assert.Equal(oma, Kalender.Wert("GeschenkOrdner"))
             Assert.Equal(2, Kalender.Wert("PictureSicherungGewählt"))
+            ' The door control shows the gift's cover and pictures at once.
+            Assert.True(Gleich(Color.Gold, CType(form.PicAdKal.Image, Bitmap)))
+            Assert.Equal(24, CType(Kalender.Feld(form.PicAdKal, "m_Bitmaps"), Bitmap()).Count(Function(b) Gleich(Color.Red, b)))
 
             My.Computer.Registry.SetValue(Kalender.Key, "PictureSicherungGewählt", 1)
             form.MenuItemGiftFolderLoad.PerformClick()

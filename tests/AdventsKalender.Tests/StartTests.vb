@@ -46,6 +46,9 @@ Public Class StartTests
             Assert.True(p.WaitForExit(30000))
         End Using
         Assert.Matches("name=""Sprachwahl""\s+type=""string"">E<", File.ReadAllText(Registry & "/values.xml"))
+        ' The choice saved the settings: one still at its default is written with its value.
+        Dim config = Directory.GetFiles(Home & "/.local/share/AdventsKalender", "user.config", SearchOption.AllDirectories).Single()
+        Assert.Matches("name=""PictureDirectoryNeu2""[^>]*>\s*<value>BilderNeu</value>", File.ReadAllText(config))
         Directory.Delete(Home, True)
     End Sub
 
