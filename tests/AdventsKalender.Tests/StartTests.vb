@@ -23,10 +23,15 @@ Public Class StartTests
     End Function
 
     Private Shared Sub Klick(name As String)
-        Using x = Process.Start("timeout", "60 xdotool search --sync --onlyvisible --name ""^" & name & "$"" mousemove --window %1 5 5 click 1")
-            x.WaitForExit()
-            Assert.Equal(0, x.ExitCode)
-        End Using
+        ' xdotool ends with 1 on an X error when a window closes during its search: search again.
+        For versuch = 1 To 3
+            Using x = Process.Start("timeout", "60 xdotool search --sync --onlyvisible --name ""^" & name & "$"" mousemove --window %1 5 5 click 1")
+                x.WaitForExit()
+                If x.ExitCode = 1 AndAlso versuch < 3 Then Continue For
+                Assert.Equal(0, x.ExitCode)
+                Return
+            End Using
+        Next
     End Sub
 
     <Fact>
