@@ -35,10 +35,11 @@ Public Class clsAlphawerteRed
             g.DrawImage(newPicture, rect, 0, 0, _
              newPicture.Width, newPicture.Height, _
              GraphicsUnit.Pixel, DemAttributes)
-            g.Dispose()
-            DemAttributes.Dispose()
         Catch ex As Exception
 
+        Finally
+            g.Dispose()
+            DemAttributes.Dispose()
         End Try
 
         Return True

@@ -56,6 +56,7 @@ Public Class clsDoorSkalierung
         Dim hBr As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Wave, Color.FromArgb(0, 0, 0, 0), Color.FromArgb(255, 176, 191, 222))
         Dim ligPen As Pen = New System.Drawing.Pen(Color.DarkOrange, 2)
         ligPen.DashStyle = Drawing2D.DashStyle.Dot
+        Dim edgePen As New System.Drawing.Pen(Color.FromArgb(200, 170, 110, 110), 2)
         lgb.GammaCorrection = True
 
 
@@ -65,13 +66,13 @@ Public Class clsDoorSkalierung
             .DrawPath(ligPen, pth)
             .FillPath(lgb, pth)
             .FillPath(hBr, pth)
-            .DrawLine(New System.Drawing.Pen(Color.FromArgb(200, 170, 110, 110), 2), _
+            .DrawLine(edgePen, _
                       rect.X - xVec, _
                       rect.Y - z, _
                       rect.X - xVec, _
                       rect.Y + rect.Height - z)
 
-            .DrawLine(New System.Drawing.Pen(Color.FromArgb(200, 170, 110, 110), 2), _
+            .DrawLine(edgePen, _
                       rect.X + rect.Width + xVec, _
                       rect.Y - z, _
                       rect.X + rect.Width + xVec, _
@@ -81,6 +82,10 @@ Public Class clsDoorSkalierung
         End With
 
         pth.Dispose()
+        lgb.Dispose()
+        hBr.Dispose()
+        ligPen.Dispose()
+        edgePen.Dispose()
 
         Return True
     End Function

@@ -49,6 +49,8 @@ Public Class clsImageRotation
 
         g.Dispose()
         path.Dispose()
+        clip.Dispose()
+        MxRot.Dispose()
 
         Return True
     End Function

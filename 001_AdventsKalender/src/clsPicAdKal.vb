@@ -162,9 +162,9 @@ Partial Public Class clsPicAdKal
 
                 End Try
 
-                ' Nothing means the registry value GeschenkOrdner was missing or could not be
-                ' read, since a failing read is swallowed above.
-                If strFrontPicture Is Nothing Then
+                ' Nothing or "" means the registry value GeschenkOrdner was missing or could not
+                ' be read, since a failing read is swallowed above.
+                If String.IsNullOrEmpty(strFrontPicture) Then
 
                     Try
 
@@ -416,6 +416,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
 
         e.Graphics.FillPolygon(shadowBrush, pointsDoorsLeft)
         e.Graphics.FillPolygon(shadowBrush, pointsDoorsRight)
+        shadowBrush.Dispose()
         ' The shadow goes first so the door wings and the number drawn by this call cover it.
         DrawOpenDoorNumber(e, intDoorNum)
 
@@ -519,6 +520,10 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
 
         e.Graphics.DrawLines(occlusionPen, pointsOcclusionLeft)
         e.Graphics.DrawLines(occlusionPen, pointsOcclusionRight)
+        blueBrush.Dispose()
+        wavePatternBrush.Dispose()
+        outlinePen.Dispose()
+        occlusionPen.Dispose()
         ' The returned path holds only the left wing, so the number is centered on that wing. The
         ' caller disposes it.
         openDoorPath.Reset()
@@ -530,7 +535,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
     Private Sub DrawOpenDoorNumber( _
     ByVal e As PaintEventArgs, intDoorNum As Integer)
 
-        Dim openDoorPath As New Drawing2D.GraphicsPath
+        Dim openDoorPath As Drawing2D.GraphicsPath
         openDoorPath = DrawOpenDoor(e, intDoorNum)
         Dim NumberFont As New Font("Arial", 11, FontStyle.Bold, GraphicsUnit.Point)
         Dim centerPointF As PointF
@@ -556,6 +561,9 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
         End With
 
         openDoorPath.Dispose()
+        NumberFont.Dispose()
+        pinselNumber.Dispose()
+        myMatrix.Dispose()
 
     End Sub
 
@@ -683,6 +691,9 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
                     Exit Sub
                 End If
 
+                ' A door without a loaded picture stays closed, as its animation draws the picture.
+                If m_Bitmaps Is Nothing OrElse i >= m_Bitmaps.Length OrElse m_Bitmaps(i) Is Nothing Then Exit Sub
+
                 Dim intWindowStyle As Integer
                 Dim chickenstyle As Integer
 
@@ -770,12 +781,13 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
             Try
                 ' The final picture is drawn once more into the door so it stays there after the
                 ' animation. If drawing throws, the door timer never starts and the sequence stops
-                ' at this step.
+                ' at this step, with the control ready for the next door.
                 grafx.DrawImage(m_Bitmaps(m_PicIndex), m_RectDoors(m_PicIndex))
                 grafx.Dispose()
                 m_DoorTimer.Start()
             Catch ex As Exception
-
+                m_bolTimersAreRunning = False
+                Me.Cursor = Cursors.Default
             End Try
 
 
@@ -860,6 +872,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
         For i = 10 To 0 Step -1
 
             rec = New RectangleF(CInt(Width / 2 - sF.Width / 2) + i, CInt(Height / 2 - sF.Height / 2) + i, sF.Width, sF.Height)
+            textBrush.Dispose()
             textBrush = New SolidBrush(Color.FromArgb(255, iColorPicText, 0, 200))
 
             ackk.DrawString(strText, font1, textBrush, rec)
@@ -877,6 +890,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
                                  CInt(Height / 2 - sF.Height / 2) - 20 + i, _
                                   sF.Width, sF.Height)
 
+            textBrush.Dispose()
             textBrush = New SolidBrush(Color.FromArgb(255, iColorPicText, iColorPicText, iColorPicText))
 
             ackk.DrawString(strText, font1, textBrush, rec)
@@ -894,6 +908,8 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
         Me.Invalidate()
         Me.Cursor = Cursors.Default
         ackk.Dispose()
+        textBrush.Dispose()
+        font1.Dispose()
 
     End Sub
 

@@ -58,6 +58,7 @@ Public Class clsSkalierung
         def_dest = New Drawing.Rectangle(rect.X + Offset, rect.Y, Offset, rect.Height)
         pen = New Drawing.Pen(Drawing.Color.FromArgb(150, 253, 127, 24), 2)
         pen.DashStyle = Drawing.Drawing2D.DashStyle.DashDotDot
+        Dim linePen As New Drawing.Pen(Drawing.Color.FromArgb(200, 170, 110, 110), 2)
 
         graf = picBox.CreateGraphics
 
@@ -70,10 +71,12 @@ Public Class clsSkalierung
             ' Drawn after the old halves so it covers them where they overlap.
             .DrawImage(newPicture, NewRect)
             ' Guide lines come last so they stay visible over both pictures.
-            .DrawLine(New Drawing.Pen(Drawing.Color.FromArgb(200, 170, 110, 110), 2), rect.X + Offset - 1 - LeftOffset, rect.Y, rect.X + Offset - 1 - LeftOffset, rect.Y + rect.Height)
-            .DrawLine(New Drawing.Pen(Drawing.Color.FromArgb(200, 170, 110, 110), 2), rect.X + Offset + 1 + LeftOffset, rect.Y, rect.X + Offset + 1 + LeftOffset, rect.Y + rect.Height)
+            .DrawLine(linePen, rect.X + Offset - 1 - LeftOffset, rect.Y, rect.X + Offset - 1 - LeftOffset, rect.Y + rect.Height)
+            .DrawLine(linePen, rect.X + Offset + 1 + LeftOffset, rect.Y, rect.X + Offset + 1 + LeftOffset, rect.Y + rect.Height)
             .Dispose()
         End With
+        pen.Dispose()
+        linePen.Dispose()
 
 
         Return True

@@ -310,8 +310,9 @@ Public Class frmMain
             Try
                 FtpZugang = php_get_ftp("ftp_cynetor")
             Catch ex As Exception
-                ' On failure the sub returns with the wait window still shown and no files
+                ' On failure the connection message is shown and the sub returns with no files
                 ' fetched. The next start retries because the file count is still below 30.
+                MsgBox(text22)
                 Exit Sub
             End Try
             Dim Split() As String = Nothing
@@ -1174,6 +1175,7 @@ Public Class frmMain
         Dim SemTitleOffsetY As Integer = 3
         i = 0
         Dim SemiFiles() As String = Directory.GetFiles(PictureDirectoryNorsania)
+        ListBoxNorsaniaMusikWahl.Items.Clear()
         For Each SemiFilename As String In SemiFiles
 
             Dim SemiFile1 As FileInfo = My.Computer.FileSystem.GetFileInfo(SemiFilename)
@@ -1182,7 +1184,6 @@ Public Class frmMain
                 Dim SemiFile As FileInfo = My.Computer.FileSystem.GetFileInfo(SemiFilename)
                 With ListBoxNorsaniaMusikWahl
                     .BeginUpdate()
-                    ' Items are cleared only in Norsania_Musik_gewählt, after a choice.
                     .Items.Add(SemiFile.Name)
                     .Width = Screen.PrimaryScreen.WorkingArea.Width \ 4
                     .Location = New Point(SemTitleOffsetX, SemTitleOffsetY)
@@ -1291,10 +1292,10 @@ Public Class frmMain
             'Chk if anzahl > 24 (oder BildLedig) -> Anzahl der Bilder in LBxPic
             Try
                 EnoughPics()
+                ' EnoughPics returns with 24 pictures listed, or with an empty list after Cancel.
+                If LBxPic.Items.Count = 0 Then Exit Sub
             Catch ex As Exception
                 MsgBox(ex.Message)
-                ' Exits EnoughPics when 24 pictures are listed; the Cancel path also returns here,
-                ' so the caller goes on with whatever LBxPic still holds.
                 Exit Sub
             End Try
 
@@ -1684,6 +1685,7 @@ Public Class frmMain
         Dim MyTitleOffsetY As Integer = 3
         i = 0
         Dim MyFiles() As String = Directory.GetFiles(PictureDirectoryEigen)
+        ListBoxMeineMusikWahl.Items.Clear()
         For Each MyFilename As String In MyFiles
 
             Dim MyFile1 As FileInfo = My.Computer.FileSystem.GetFileInfo(MyFilename)
@@ -1803,6 +1805,7 @@ Public Class frmMain
             'Chk if anzahl > 24 (oder BildLedig) -> Anzahl der Bilder in LBxPic
             Try
                 EnoughGiftPics()
+                If LBxPic.Items.Count = 0 Then Exit Sub
             Catch ex As Exception
                 MsgBox(ex.Message)
                 Exit Sub
@@ -2066,12 +2069,14 @@ Public Class frmMain
                      "Application is loading your pictures")
                 End Select
 
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message)
+                Exit Sub
             End Try
             Exit While
         End While
 
-        ' Reached only after a confirmed folder or an error; a cancelled dialog returns earlier.
+        ' Reached only after a confirmed folder; a cancelled dialog or an error returns earlier.
         FolderBrowserGiftDir.Dispose()
 
         PictureGiftDir(sender, e)

@@ -57,7 +57,9 @@ Public Class FormStartForm
             ' Closing the main form ends the launcher, and only after a successful start.
             Me.Close()
         Catch ex As Exception
-
+            ' The form stays until Button1 closes it, with the progress stopped and the error shown.
+            Timer1.Stop()
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class

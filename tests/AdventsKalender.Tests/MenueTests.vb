@@ -107,15 +107,21 @@ Public Class MenueTests
             Assert.Equal("Sie haben dem Kalender noch keine eigenen Bilder hinzugefügt", wait.Label1.Text)
             Assert.Equal(4, Kalender.Wert("PictureSicherungGewählt"))
 
-            ' 26 chosen: the list takes 24.
+            ' 3 chosen, then Cancel: nothing is replaced or marked.
             Dim chosen = Kalender.Bilder(k.Root & "Fotos", 26)
+            Dim neu = k.Root & Settings.Default.PictureDirectoryNeu2 & "/"
+            k.Antworten(Kalender.Dateien(form.OpenFileDialogPic1, chosen.Take(3).ToArray()), Kalender.Taste(DialogResult.Cancel))
+            form.MenuItemOwnPicsCreate.PerformClick()
+            Assert.False(Directory.Exists(neu))
+            Assert.Equal(4, Kalender.Wert("PictureSicherungGewählt"))
+
+            ' 26 chosen: the list takes 24.
             Dim front = Kalender.Bild(k.Root & "Titel.jpg", Color.Gold)
             k.Antworten(Kalender.Dateien(form.OpenFileDialogPic1, chosen),
                         Kalender.Taste(DialogResult.OK),
                         Kalender.Dateien(form.OpenFileDialogPic2, front),
                         Kalender.Taste(DialogResult.No))
             Assert.Throws(Of NotSupportedException)(Sub() form.MenuItemOwnPicsCreate.PerformClick())
-            Dim neu = k.Root & Settings.Default.PictureDirectoryNeu2 & "/"
             Assert.Equal(Enumerable.Range(1, 24).Select(Function(n) "Bild" & n & ".jpg").Concat({"ZTitle.jpg"}).OrderBy(Function(n) n),
                          Directory.GetFiles(neu).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n))
             Assert.Equal(1, Kalender.Wert("PictureSicherungGewählt"))
@@ -219,6 +225,10 @@ Public Class MenueTests
             Dim oma = k.Root & "Oma"
             Assert.Equal(26, Directory.GetFiles(oma).Length)
             Assert.True(File.Exists(oma & "/ZTitle.jpg") AndAlso File.Exists(oma & "/Lied.wav") AndAlso File.Exists(oma & "/Bild24.jpg"))
+            ' 3 chosen, then Cancel: the gift folder keeps what it holds.
+            k.Antworten(Name("Oma"), Kalender.Dateien(form.OpenFileDialogGift, chosen.Take(3).ToArray()), Kalender.Taste(DialogResult.Cancel))
+            form.MenuItemGiftFolderCreate.PerformClick()
+            Assert.Equal(26, Directory.GetFiles(oma).Length)
 
             Dim wrong = Directory.CreateDirectory(k.Root & "Falsch").FullName
             k.Antworten(Kalender.Ordner(form.FolderBrowserGiftDir, wrong), Kalender.Taste(DialogResult.Yes), Kalender.Taste(DialogResult.OK),

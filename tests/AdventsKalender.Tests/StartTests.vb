@@ -66,7 +66,9 @@ Public Class StartTests
             Klick("OK")
         End Using
         Assert.Matches("name=""Sprachwahl""\s+type=""string"">D<", File.ReadAllText(Registry & "/values.xml"))
+        ' No Startpath: the start's error is shown, then the form stays until Button1.
         Using p = Starten("AdventskalenderStartform.exe")
+            Klick("OK")
             Assert.False(p.WaitForExit(3000))
             Klick("Button1")
             Assert.True(p.WaitForExit(30000))

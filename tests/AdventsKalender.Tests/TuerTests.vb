@@ -70,11 +70,16 @@ Public Class TuerTests
     <Fact>
     Public Sub Test_day_lets_any_closed_door_open()
         Using k As New Kalender
+            ' 22 pictures and the cover: the 24th door has none and stays closed.
+            File.Delete(PictureDirectoryNorsania & "/Bild23.jpg")
+            File.Delete(PictureDirectoryNorsania & "/Bild24.jpg")
             Dim form = k.Starten()
             form.MenuItemTest.PerformClick()
             Assert.Equal(24, Settings.Default.Trialday)
             Kalender.Maus(form.PicAdKal, 23)
-            Assert.True(form.PicAdKal.m_isOpen(23))
+            Assert.False(form.PicAdKal.m_isOpen(23))
+            Kalender.Maus(form.PicAdKal, 22)
+            Assert.True(form.PicAdKal.m_isOpen(22))
         End Using
     End Sub
 
