@@ -58,12 +58,12 @@ Partial Public Class clsPicAdKal
         Dock = DockStyle.Fill
         SizeMode = PictureBoxSizeMode.StretchImage
 
-        Dim strFrontPicture As String = ""
+        Dim strPictureDirectory As String = ""
         Dim strFrontPath As String = ""
 
         'GetDirectories back in a backupStyle declared in Module1
         If intPictureSicherungGewählt = 4 Then
-            strFrontPicture = PictureDirectoryNorsania
+            strPictureDirectory = PictureDirectoryNorsania
             strFrontPath = PictureDirectoryNorsania &
                 "\" & My.MySettings.Default.FrontPictureNorsania
         End If
@@ -77,7 +77,7 @@ Partial Public Class clsPicAdKal
                     ' Bild10.jpg serves as the marker that the own folder is filled. If it is
                     ' missing, every file of the shipped folder is copied in, overwriting
                     ' same-named files.
-                    strFrontPicture = PictureDirectoryEigen
+                    strPictureDirectory = PictureDirectoryEigen
 
                     'Try to recreate picture folder before using the pictures again
                 Else
@@ -92,7 +92,7 @@ Partial Public Class clsPicAdKal
                             "\" & checkPicFileInfo.Name, True)
                     Next strPicfile
 
-                    strFrontPicture = PictureDirectoryEigen
+                    strPictureDirectory = PictureDirectoryEigen
 
                 End If
 
@@ -119,7 +119,7 @@ Partial Public Class clsPicAdKal
         Catch ex As Exception
             ' Any failure on level 1 falls back to the shipped folder for this run and stores
             ' level 4 for later runs. If the registry write fails too, that is ignored.
-            strFrontPicture = PictureDirectoryNorsania
+            strPictureDirectory = PictureDirectoryNorsania
 
             strFrontPath = PictureDirectoryNorsania &
                 "\" & My.MySettings.Default.FrontPictureNorsania
@@ -153,7 +153,7 @@ Partial Public Class clsPicAdKal
 
                     KeyName = BasisKey.Name
 
-                    strFrontPicture = CStr(My.Computer.Registry.GetValue(KeyName,
+                    strPictureDirectory = CStr(My.Computer.Registry.GetValue(KeyName,
                                 "GeschenkOrdner", Nothing))
 
                     BasisKey.Close()
@@ -164,7 +164,7 @@ Partial Public Class clsPicAdKal
 
                 ' Nothing or "" means the registry value GeschenkOrdner was missing or could not
                 ' be read, since a failing read is swallowed above.
-                If String.IsNullOrEmpty(strFrontPicture) Then
+                If String.IsNullOrEmpty(strPictureDirectory) Then
 
                     Try
 
@@ -190,13 +190,13 @@ Partial Public Class clsPicAdKal
                 Else
                     ' On level 2 the folder from the registry supplies both the cover and the door
                     ' pictures, and the cover keeps the shipped file name.
-                    strFrontPath = strFrontPicture &
+                    strFrontPath = strPictureDirectory &
                         "\" & My.MySettings.Default.FrontPictureNorsania
                 End If
             End If
 
         Catch ey As Exception
-            strFrontPicture = PictureDirectoryNorsania
+            strPictureDirectory = PictureDirectoryNorsania
 
             strFrontPath = PictureDirectoryNorsania &
                 "\" & My.MySettings.Default.FrontPictureNorsania
@@ -227,13 +227,12 @@ Partial Public Class clsPicAdKal
         End Try
 
         'load pictures from calendar
-        Dim strCalenderFiles As String = My.MySettings.Default.PictureFormat
         Dim strCalenderFile As String
         Dim allFiles() As String
 
         Try
             i = 0
-            allFiles = IO.Directory.GetFiles(strFrontPicture, strCalenderFiles)
+            allFiles = IO.Directory.GetFiles(strPictureDirectory, My.MySettings.Default.PictureFormat)
             ' Bitmap i is shown for door i, so the order GetFiles returns decides which picture
             ' belongs to which day. An empty folder gives an empty array. A file that fails to
             ' load ends the loop and leaves the later entries Nothing.
@@ -694,19 +693,16 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
                 ' A door without a loaded picture stays closed, as its animation draws the picture.
                 If m_Bitmaps Is Nothing OrElse i >= m_Bitmaps.Length OrElse m_Bitmaps(i) Is Nothing Then Exit Sub
 
-                Dim intWindowStyle As Integer
-                Dim chickenstyle As Integer
-
                 If m_WaveOn Then
                     If intSemMusicLoaded = 1 Then
 
                         ' intSemMusicLoaded = 1 picks the shipped music file, and any other value
-                        ' picks the own one. The return values are not used.
-                        chickenstyle = PlayWave(PictureDirectoryNorsania & _
+                        ' picks the own one.
+                        PlayWave(PictureDirectoryNorsania & _
                         "\" & My.MySettings.Default.MusikDateiNorsania, SND_ASYNC)
                     Else
 
-                        intWindowStyle = PlayWave(PictureDirectoryEigen & _
+                        PlayWave(PictureDirectoryEigen & _
                         "\" & My.MySettings.Default.MusikDateiEigen, SND_ASYNC)
                     End If
 
@@ -798,9 +794,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
     Private Sub m_DoorTimer_Tick(ByVal sender As Object, _
     ByVal e As EventArgs)
 
-        Dim fade As clsAnimationBase = m_DoorSkalierung
-
-        If Not fade.Fade(Me, Nothing, Nothing, m_RectDoors(m_PicIndex)) Then
+        If Not m_DoorSkalierung.Fade(Me, Nothing, Nothing, m_RectDoors(m_PicIndex)) Then
 
             m_DoorTimer.Stop()
             Me.Invalidate()
@@ -815,17 +809,15 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
 
     Private Sub AfterTimersTick()
 
-        Dim ackk As Graphics = CreateGraphics()
+        Dim grafx As Graphics = CreateGraphics()
         ' Drawing through CreateGraphics is not kept. The Invalidate at the end repaints the
         ' control through its Paint handler and removes the picture and text.
-        ackk.DrawImage(m_Bitmaps(m_PicIndex), 0, 0, Width, Height)
+        grafx.DrawImage(m_Bitmaps(m_PicIndex), 0, 0, Width, Height)
         Dim strText As String = ""
         Dim font1 As Font
 
-        Dim e As PaintEventArgs = Nothing
         Dim sF As SizeF
         Dim iColorPicText As Integer
-        Dim strSprachkennziffer As String
 
         iColorPicText = 220
 
@@ -833,9 +825,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
         ' padding space, as in " 5. Dezember".
         If m_PicIndex <> 23 Then
 
-            strSprachkennziffer = strSprachwahl
-
-            Select Case strSprachkennziffer
+            Select Case strSprachwahl
 
                 Case Is = "D"
                     strText = m_ArrayNumbers(m_PicIndex) & ". " & "Dezember"
@@ -845,9 +835,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
 
             End Select
         Else
-            strSprachkennziffer = strSprachwahl
-
-            Select Case strSprachkennziffer
+            Select Case strSprachwahl
 
                 Case Is = "D"
                     strText = "Heiligabend"
@@ -861,9 +849,9 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
 
         font1 = New Font("Arial", 50, FontStyle.Bold, GraphicsUnit.Point)
         Dim textBrush As New SolidBrush(Color.FromArgb(255, iColorPicText, iColorPicText, iColorPicText))
-        sF = ackk.MeasureString(strText, font1)
+        sF = grafx.MeasureString(strText, font1)
         Dim rec As RectangleF = New RectangleF(CInt(Width / 2 - sF.Width / 2), CInt(Height / 2 - sF.Height / 2), sF.Width, sF.Height)
-        ackk.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
+        grafx.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
         ' Pending messages run here, before the blocking loops start.
         Application.DoEvents()
 
@@ -875,7 +863,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
             textBrush.Dispose()
             textBrush = New SolidBrush(Color.FromArgb(255, iColorPicText, 0, 200))
 
-            ackk.DrawString(strText, font1, textBrush, rec)
+            grafx.DrawString(strText, font1, textBrush, rec)
 
             'mache den verlauf diesen neuen spotlights hell nach unten tangierend 
             iColorPicText = iColorPicText - 20
@@ -893,7 +881,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
             textBrush.Dispose()
             textBrush = New SolidBrush(Color.FromArgb(255, iColorPicText, iColorPicText, iColorPicText))
 
-            ackk.DrawString(strText, font1, textBrush, rec)
+            grafx.DrawString(strText, font1, textBrush, rec)
 
             'mache den verlauf diesen neuen spotlights hell nach oben tangierend
             iColorPicText = iColorPicText + 25
@@ -907,7 +895,7 @@ ByVal e As PaintEventArgs, intDoorNum As Integer)
         m_bolTimersAreRunning = False
         Me.Invalidate()
         Me.Cursor = Cursors.Default
-        ackk.Dispose()
+        grafx.Dispose()
         textBrush.Dispose()
         font1.Dispose()
 
