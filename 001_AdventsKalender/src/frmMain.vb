@@ -13,7 +13,6 @@ Imports System.Collections.ObjectModel
 Public Class frmMain
 
     Friend WithEvents PicAdKal As clsPicAdKal
-    Private DoorIsOpen As clsDoorIsOpen
     Private CTE As CatchThreadExeption
     ''' <summary>
     ''' fileExtension is reused as scratch state; each file loop sets it before comparing.
@@ -31,10 +30,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub MyApplication_Startup1()
 
-        Dim PictureSicherungsMarker As String = ""
-
-        Dim RegDateipfad As String = My.MySettings.Default.SemServer
-        Dim text22 As String = "Die Internetverbindung zum Downloaden der Kalenderbilder kann nicht hergestellt werden" + vbCrLf + vbCrLf + _
+        Dim strVerbindungsfehler As String = "Die Internetverbindung zum Downloaden der Kalenderbilder kann nicht hergestellt werden" + vbCrLf + vbCrLf + _
                                "Stellen Sie eine Internetverbindung her und starten Sie den Adventskalender danach erneut"
 
         ' i is a shared counter that several methods reset and reuse.
@@ -42,8 +38,7 @@ Public Class frmMain
 
         fileExtension = ".jpg"
 
-        ' Inst is a String, so this stores "0".
-        Dim Inst As String = CInt(0)
+        Dim Inst As String = "0"
 
         strKalenderStammverzeichnis = Get_Str_Value("Software\NORSANIA\Adventskalender", "Startpath")
         ' An empty result covers both a missing value and any registry failure, because
@@ -56,8 +51,6 @@ Public Class frmMain
         ' example, "C:\Kalender\" gives "C:\Kalender\sPD".
         PictureDirectoryNorsania = strKalenderStammverzeichnis & "sPD"
         PictureDirectoryEigen = strKalenderStammverzeichnis & "oPD"
-
-        PictureSicherungsMarker = "Bild"
 
         Dim Widmung As Integer = 0
         Try
@@ -259,7 +252,6 @@ Public Class frmMain
                 ' Option Compare Text makes this comparison case-insensitive, so ".WAV" counts as
                 ' well.
                 If File1.Extension = fileExtension Then
-                    Dim MyFile As FileInfo = My.Computer.FileSystem.GetFileInfo(findMyWavFile)
                     i = i + 1
                 End If
             Next
@@ -269,8 +261,7 @@ Public Class frmMain
 
         Dim AnzDatei As Integer = 0
         If My.Computer.FileSystem.DirectoryExists(PictureDirectoryNorsania) = True Then
-            Dim files As Object = My.Computer.FileSystem.GetFiles(PictureDirectoryNorsania)
-            AnzDatei = files.count
+            AnzDatei = My.Computer.FileSystem.GetFiles(PictureDirectoryNorsania).Count
         Else
             My.Computer.FileSystem.CreateDirectory(PictureDirectoryNorsania)
         End If
@@ -312,19 +303,19 @@ Public Class frmMain
             Catch ex As Exception
                 ' On failure the connection message is shown and the sub returns with no files
                 ' fetched. The next start retries because the file count is still below 30.
-                MsgBox(text22)
+                MsgBox(strVerbindungsfehler)
                 Exit Sub
             End Try
-            Dim Split() As String = Nothing
-            Dim sftp_host As Object   ' erstmal undefiniert, Object später
-            Dim sftp_benutzer As Object
+            Dim Zugangsdaten() As String
+            Dim sftp_benutzer As String
+            Dim sftp_passwort As String
             Try
                 ' The reply must hold at least two "|"-separated fields. RemoveEmptyEntries drops
                 ' empty ones, so "a||b" still yields two. With fewer than two, the index throws
                 ' and the catch returns without downloading.
-                Split = FtpZugang.Split(New String() {"|"}, System.StringSplitOptions.RemoveEmptyEntries)
-                sftp_host = Split(0).Trim
-                sftp_benutzer = Split(1).Trim
+                Zugangsdaten = FtpZugang.Split(New String() {"|"}, System.StringSplitOptions.RemoveEmptyEntries)
+                sftp_benutzer = Zugangsdaten(0).Trim
+                sftp_passwort = Zugangsdaten(1).Trim
             Catch ex As Exception
                 Exit Sub
             End Try
@@ -338,8 +329,7 @@ Public Class frmMain
             frmWartefenster.Label1.Update()
             frmWartefenster.Update()
 
-            Dim Savesession As Sftp_Download_Ordnerinhalt = Nothing
-            Savesession = New Sftp_Download_Ordnerinhalt(sftp_host1und1, sftp_host, sftp_benutzer)
+            Dim Savesession As New Sftp_Download_Ordnerinhalt(sftp_host1und1, sftp_benutzer, sftp_passwort)
             If My.Computer.FileSystem.DirectoryExists(PictureDirectoryNorsania) = False Then
                 My.Computer.FileSystem.CreateDirectory(PictureDirectoryNorsania)
             End If
@@ -390,7 +380,6 @@ Public Class frmMain
         ' Create the WshShell object.
         Dim shl As New IWshRuntimeLibrary.WshShell
         Dim shortcut As Object
-        Dim sc As Object
         ' Delete shortcut on Desktop if it already exists.
         If My.Computer.FileSystem.FileExists( _
             My.Computer.FileSystem.SpecialDirectories.Desktop & _
@@ -416,10 +405,9 @@ Public Class frmMain
             End Try
         End If
         ' Create a shortcut object on the desktop.
-        sc = shl.CreateShortcut( _
+        shortcut = shl.CreateShortcut( _
             My.Computer.FileSystem.SpecialDirectories.Desktop & _
             "\Adventskalender.lnk")
-        shortcut = sc
         With shortcut
             ' Set the program that this shortcut starts.
             .TargetPath = path & "cynetor initializer.exe"
@@ -431,7 +419,7 @@ Public Class frmMain
             .WorkingDirectory = path
 
             ' Assign a description.
-            Dim text As String = "Adventskalender starten" & vbCrLf & "Ort: " & path.ToString & "AdventsKalender.exe"
+            Dim text As String = "Adventskalender starten" & vbCrLf & "Ort: " & path & "AdventsKalender.exe"
             .Description = text
 
             ' Make it start normally in a window.
@@ -479,7 +467,7 @@ Public Class frmMain
         Dim LW4 As String = "F:\"
         Dim LW5 As String = "G:\"
         Dim LW6 As String = "H:\"
-        Dim LW As String = 0
+        Dim LW As String = "0"
         Dim DInfo As IO.DriveInfo
         DInfo = My.Computer.FileSystem.GetDriveInfo(LW1)
         If DInfo.DriveType = IO.DriveType.Fixed Then
@@ -508,7 +496,6 @@ Public Class frmMain
             End If
         End If
 
-        Dim FoundDrive As String = LW
         ' Windows paths ignore case, so this folder and the "NORSANIA" folder below are the same
         ' directory.
         Dim Directory11 As String = LW & "Norsania"
@@ -1178,10 +1165,9 @@ Public Class frmMain
         ListBoxNorsaniaMusikWahl.Items.Clear()
         For Each SemiFilename As String In SemiFiles
 
-            Dim SemiFile1 As FileInfo = My.Computer.FileSystem.GetFileInfo(SemiFilename)
+            Dim SemiFile As FileInfo = My.Computer.FileSystem.GetFileInfo(SemiFilename)
             fileExtension = ".wav"
-            If SemiFile1.Extension = fileExtension Then
-                Dim SemiFile As FileInfo = My.Computer.FileSystem.GetFileInfo(SemiFilename)
+            If SemiFile.Extension = fileExtension Then
                 With ListBoxNorsaniaMusikWahl
                     .BeginUpdate()
                     .Items.Add(SemiFile.Name)
@@ -1396,8 +1382,8 @@ Public Class frmMain
             ' Files with the same name are overwritten. MusikDateiEigen ends as the last file
             ' picked, and OwnWavNumber grows once per file, even for a file that replaces an
             ' existing one.
-            My.Computer.FileSystem.CopyFile(filename, PictureDirectoryEigen & "\" & File1.Name.ToString, True)
-            My.MySettings.Default.MusikDateiEigen = File1.Name.ToString
+            My.Computer.FileSystem.CopyFile(filename, PictureDirectoryEigen & "\" & File1.Name, True)
+            My.MySettings.Default.MusikDateiEigen = File1.Name
             My.MySettings.Default.OwnWavNumber = My.MySettings.Default.OwnWavNumber + 1
             My.MySettings.Default.Save()
         Next
@@ -1457,9 +1443,9 @@ Public Class frmMain
                         answer = MsgBox("You only have selected " & anzahl & " Pictures" & vbCrLf + vbCrLf + _
                                         "I'm still missing " & 24 - anzahl & " Pictures", MsgBoxStyle.OkCancel)
                 End Select
-                ' MsgBox returns 1 for OK. OK reopens the picture dialog and the loop counts
-                ' again; Cancel clears the list and leaves.
-                If answer = 1 Then
+                ' OK reopens the picture dialog and the loop counts again; Cancel clears the list
+                ' and leaves.
+                If answer = vbOK Then
                     OpenFileDialogPic1.ShowDialog()
                 Else
                     LBxPic.Items.Clear()
@@ -1688,10 +1674,9 @@ Public Class frmMain
         ListBoxMeineMusikWahl.Items.Clear()
         For Each MyFilename As String In MyFiles
 
-            Dim MyFile1 As FileInfo = My.Computer.FileSystem.GetFileInfo(MyFilename)
+            Dim MyFile As FileInfo = My.Computer.FileSystem.GetFileInfo(MyFilename)
             fileExtension = ".wav"
-            If MyFile1.Extension = fileExtension Then
-                Dim MyFile As FileInfo = My.Computer.FileSystem.GetFileInfo(MyFilename)
+            If MyFile.Extension = fileExtension Then
                 With ListBoxMeineMusikWahl
                     .BeginUpdate()
                     .Items.Add(MyFile.Name)
@@ -1920,7 +1905,7 @@ Public Class frmMain
                         answer = MsgBox("You only have " & anzahl & " Pictures selected" & vbCrLf + vbCrLf & _
                                         "I'm still missing " & 24 - anzahl & " Pictures", MsgBoxStyle.OkCancel)
                 End Select
-                If answer = 1 Then
+                If answer = vbOK Then
                     OpenFileDialogGift.ShowDialog()
                 Else
                     LBxPic.Items.Clear()
@@ -1980,7 +1965,7 @@ Public Class frmMain
         Me.Activate()
         For Each filename As String In Me.OpenFileDialogMusicGift.FileNames
             Dim File1 As FileInfo = My.Computer.FileSystem.GetFileInfo(filename)
-            My.Computer.FileSystem.CopyFile(filename, GiftPath & "\" & File1.Name.ToString, True)
+            My.Computer.FileSystem.CopyFile(filename, GiftPath & "\" & File1.Name, True)
         Next
         Thread.Sleep(1000)
     End Sub
@@ -2004,12 +1989,12 @@ Public Class frmMain
                                             FolderBrowserGiftDir.SelectedPath & vbCrLf + vbCrLf & _
                                             " the right one ?", MsgBoxStyle.YesNo)
                     End Select
-                    ' MsgBox returns 7 for No, which shows the folder dialog again.
-                    If answer = 7 Then
+                    ' No shows the folder dialog again.
+                    If answer = vbNo Then
                         Continue While
                     End If
                     'Speicher den Pfad in Settings
-                    My.Settings.ImportPath = FolderBrowserGiftDir.SelectedPath.ToString
+                    My.Settings.ImportPath = FolderBrowserGiftDir.SelectedPath
                     My.Settings.Save()
                     'Create the ImportDirectory if not existing
                     If Not Directory.Exists(strKalenderStammverzeichnis & My.Settings.ImportNewDirName) Then
@@ -2020,7 +2005,7 @@ Public Class frmMain
                         RKey = strRegBasisKey + My.Application.Info.ProductName
                         BasisKey = My.Computer.Registry.CurrentUser.OpenSubKey(RKey)
                         KeyName = BasisKey.Name
-                        My.Computer.Registry.SetValue(KeyName, "GeschenkOrdner", FolderBrowserGiftDir.SelectedPath.ToString)
+                        My.Computer.Registry.SetValue(KeyName, "GeschenkOrdner", FolderBrowserGiftDir.SelectedPath)
                         BasisKey.Close()
                     Catch ex As Exception
                         ' Geschenkordner bleibt Null
