@@ -549,17 +549,17 @@ Public Class frmMain
 
     Private Sub Hinweis()
 
-        ' Timings in milliseconds: P = 2500 before the first step, P1 = 700 between steps (five
-        ' times, 3500 in all), and P + 800 = 3300 at the end. The notice blocks the UI thread for
-        ' about 9.3 seconds plus the resize steps.
-        Dim H As Integer = 520
-        Dim H1 As Integer = 134
-        Dim H2 As Integer = 182
-        Dim H3 As Integer = 232
-        Dim H4 As Integer = 282
-        Dim P As Integer = 2500
-        Dim P1 As Integer = 700
-        Dim S As Integer = 1
+        ' Timings in milliseconds: Pause = 2500 before the first step, PauseZeile = 700 between
+        ' steps (five times, 3500 in all), and Pause + 800 = 3300 at the end. The notice blocks the
+        ' UI thread for about 9.3 seconds plus the resize steps.
+        Dim Breite As Integer = 520
+        Dim Hoehe As Integer = 134
+        Dim HoeheZeile2 As Integer = 182
+        Dim HoeheZeile3 As Integer = 232
+        Dim HoeheZeile4 As Integer = 282
+        Dim Pause As Integer = 2500
+        Dim PauseZeile As Integer = 700
+        Dim PauseSchritt As Integer = 1
 
         i = 0
 
@@ -576,9 +576,9 @@ Public Class frmMain
 
             End Select
             ' The notice is 100 pixels wider than its first label.
-            H = SemRegHinweis.Label1.Width + 100
+            Breite = SemRegHinweis.Label1.Width + 100
             .Label1.Visible = True
-            .Size = New Size(H, H1)
+            .Size = New Size(Breite, Hoehe)
             .StartPosition = FormStartPosition.CenterScreen
             ' The default wait window is closed before the notice appears, so the two are never
             ' shown together.
@@ -587,19 +587,19 @@ Public Class frmMain
             .Refresh()
         End With
         Application.DoEvents()
-        Thread.Sleep(P)
+        Thread.Sleep(Pause)
 
         ' The extra increment inside the loop makes each pass add 2 pixels. 134 to 182 takes 25
         ' passes and leaves i at 184, which becomes the start height of the next step. The next
         ' two loops behave the same way, ending at 234 and then 284.
-        For i = H1 To H2
-            Thread.Sleep(S)
-            SemRegHinweis.Size = New Size(H, i)
+        For i = Hoehe To HoeheZeile2
+            Thread.Sleep(PauseSchritt)
+            SemRegHinweis.Size = New Size(Breite, i)
             SemRegHinweis.Update()
             i = i + 1
         Next
-        H1 = i
-        Thread.Sleep(P1)
+        Hoehe = i
+        Thread.Sleep(PauseZeile)
         Select Case strSprachwahl
             Case "D"
                 SemRegHinweis.Label2.Text = lab2a
@@ -609,15 +609,15 @@ Public Class frmMain
 
         SemRegHinweis.Label2.Visible = True
         Application.DoEvents()
-        Thread.Sleep(P1)
-        For i = H1 To H3
-            Thread.Sleep(S)
-            SemRegHinweis.Size = New Size(H, i)
+        Thread.Sleep(PauseZeile)
+        For i = Hoehe To HoeheZeile3
+            Thread.Sleep(PauseSchritt)
+            SemRegHinweis.Size = New Size(Breite, i)
             SemRegHinweis.Update()
             i = i + 1
         Next
-        H1 = i
-        Thread.Sleep(P1)
+        Hoehe = i
+        Thread.Sleep(PauseZeile)
         Select Case strSprachwahl
             Case "D"
                 SemRegHinweis.Label3.Text = lab3a
@@ -627,16 +627,16 @@ Public Class frmMain
         SemRegHinweis.Label3.Visible = True
         Application.DoEvents()
 
-        Thread.Sleep(P1)
-        For i = H1 To H4
-            Thread.Sleep(S)
-            SemRegHinweis.Size = New Size(H, i)
+        Thread.Sleep(PauseZeile)
+        For i = Hoehe To HoeheZeile4
+            Thread.Sleep(PauseSchritt)
+            SemRegHinweis.Size = New Size(Breite, i)
 
             SemRegHinweis.Refresh()
             i = i + 1
         Next
-        H1 = i
-        Thread.Sleep(P1)
+        Hoehe = i
+        Thread.Sleep(PauseZeile)
         Select Case strSprachwahl
             Case "D"
                 SemRegHinweis.Label4.Text = lab4a
@@ -647,7 +647,7 @@ Public Class frmMain
         SemRegHinweis.Refresh()
         Application.DoEvents()
 
-        Thread.Sleep(P + 800)
+        Thread.Sleep(Pause + 800)
         With SemRegHinweis
             .Close()
         End With
