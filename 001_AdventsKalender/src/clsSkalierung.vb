@@ -29,10 +29,10 @@ Public Class clsSkalierung
         Dim newX As Integer     'neue Startposition X
         Dim pen As Drawing.Pen
 
-        Dim def_dest As Drawing.Rectangle   'definiert das Teilbild der rechten Bildhälfte als Quellbild
-        Dim def_partLin As Drawing.Rectangle   'Position des Teilbildes der linken Bildhälfte als Zielbild
+        Dim def_quelleRechts As Drawing.Rectangle   'definiert das Teilbild der rechten Bildhälfte als Quellbild
+        Dim def_partLinks As Drawing.Rectangle   'Position des Teilbildes der linken Bildhälfte als Zielbild
         Dim def_partRechts As Drawing.Rectangle  'Position des Teilbildes der rechten Bildhälfte als Zielbild
-        Dim def_partMitte As Drawing.Rectangle  'Position des Teilbildes der linken Bildhälfte als Quellbild
+        Dim def_quelleLinks As Drawing.Rectangle  'Position des Teilbildes der linken Bildhälfte als Quellbild
 
         ' If the base check fails, nothing is drawn.
         If Not (MyBase.Fade(picBox, oldPicture, newPicture, rect)) Then
@@ -52,10 +52,10 @@ Public Class clsSkalierung
         LeftOffset = (Offset * CurrentStep) / Steps()
 
         NewRect = New Drawing.Rectangle(newX, rect.Y, PicWidth, rect.Height)
-        def_partLin = New Drawing.Rectangle(rect.X, rect.Y, Offset - LeftOffset, rect.Height)
-        def_partMitte = New Drawing.Rectangle(rect.X, rect.Y, Offset, rect.Height)
+        def_partLinks = New Drawing.Rectangle(rect.X, rect.Y, Offset - LeftOffset, rect.Height)
+        def_quelleLinks = New Drawing.Rectangle(rect.X, rect.Y, Offset, rect.Height)
         def_partRechts = New Drawing.Rectangle(rect.X + Offset + LeftOffset, rect.Y, Offset - LeftOffset, rect.Height)
-        def_dest = New Drawing.Rectangle(rect.X + Offset, rect.Y, Offset, rect.Height)
+        def_quelleRechts = New Drawing.Rectangle(rect.X + Offset, rect.Y, Offset, rect.Height)
         pen = New Drawing.Pen(Drawing.Color.FromArgb(150, 253, 127, 24), 2)
         pen.DashStyle = Drawing.Drawing2D.DashStyle.DashDotDot
         Dim linePen As New Drawing.Pen(Drawing.Color.FromArgb(200, 170, 110, 110), 2)
@@ -64,9 +64,9 @@ Public Class clsSkalierung
 
         With graf
             ' The whole left half is squeezed into the shrinking target, not cropped.
-            .DrawImage(oldPicture, def_partLin, def_partMitte, Drawing.GraphicsUnit.Pixel)
-            .DrawRectangle(pen, def_partLin)
-            .DrawImage(oldPicture, def_partRechts, def_dest, Drawing.GraphicsUnit.Pixel)
+            .DrawImage(oldPicture, def_partLinks, def_quelleLinks, Drawing.GraphicsUnit.Pixel)
+            .DrawRectangle(pen, def_partLinks)
+            .DrawImage(oldPicture, def_partRechts, def_quelleRechts, Drawing.GraphicsUnit.Pixel)
             .DrawRectangle(pen, def_partRechts)
             ' Drawn after the old halves so it covers them where they overlap.
             .DrawImage(newPicture, NewRect)
