@@ -33,23 +33,23 @@ Public Class Sftp_Download_Ordnerinhalt
     End Sub
     Public Function Download_All_Files_in_Directory(ByVal remoteFilePath As String, ByVal localFilePath As String) As Integer
         Try
-            Dim win As New WinSCP.TransferOptions()
-            win.TransferMode = WinSCP.TransferMode.Binary
-            Dim o As WinSCP.TransferOperationResult
-            o = session.GetFiles(remoteFilePath, localFilePath, False, win)
-            o.Check()
-            Return o.Transfers.Count
+            Dim options As New WinSCP.TransferOptions()
+            options.TransferMode = WinSCP.TransferMode.Binary
+            Dim result As WinSCP.TransferOperationResult
+            result = session.GetFiles(remoteFilePath, localFilePath, False, options)
+            result.Check()
+            Return result.Transfers.Count
         Catch ex As Exception
             Return 0
         End Try
     End Function
 
     Private Function fingerprint(ByVal host As String) As String
-        Dim aHaOption As New SessionOptions
-        aHaOption.Protocol = Protocol.Sftp
-        aHaOption.HostName = host
-        Dim aHaDialog As New Session
-        Return aHaDialog.ScanFingerprint(aHaOption)
+        Dim scanOptions As New SessionOptions
+        scanOptions.Protocol = Protocol.Sftp
+        scanOptions.HostName = host
+        Dim scanSession As New Session
+        Return scanSession.ScanFingerprint(scanOptions)
     End Function
 
 End Class
