@@ -16,7 +16,7 @@ Public Class clsDoorIsOpen
         ' The i here is the shared Module1.i, which the array index reads.
         For i = 1 To 24
             FileGet(freeF, IsOpen, i)
-            DoorIsOpenArray(Module1.i - 1) = IsOpen.IsOpen
+            DoorIsOpenArray(i - 1) = IsOpen.IsOpen
         Next
         FileClose(freeF)
 
@@ -50,7 +50,7 @@ Public Class clsDoorIsOpen
         '~~~~Intialisieren der Datei für alle 24 Türchen mit den bis dato offenen Türchen
         For i = 1 To 24
             FileGet(freeF, IsOpen, i)
-            IsOpen.IsOpen = ChangedBoolean(Module1.i - 1)
+            IsOpen.IsOpen = ChangedBoolean(i - 1)
             FilePut(freeF, IsOpen, i)
         Next
         FileClose(freeF)

@@ -18,7 +18,7 @@ Public Class clsPathFade
         Dim path As New Drawing2D.GraphicsPath()
         ' Ten horizontal stripes: with Height 200 each band is 20 px, and at step 5 its visible
         ' part is 10 px tall.
-        For Module1.i = 0 To 9
+        For i = 0 To 9
             Dim RectBuf As New Rectangle(rect.X, _
                CInt(rect.Y + i * rect.Height / 10), _
                 rect.Width, _
