@@ -21,25 +21,25 @@ Public Class clsAlphawerteRed
             Return False
         End If
         Dim AlphaValuePercent As Single = Me.CurrentStep / Me.Steps()
-        Dim DemColorMatrix As New ColorMatrix
+        Dim alphaMatrix As New ColorMatrix
 
         ' Matrix33 scales the alpha channel, so at step 15 it is 0.5.
-        DemColorMatrix.Matrix33 = AlphaValuePercent
+        alphaMatrix.Matrix33 = AlphaValuePercent
 
-        Dim DemAttributes As New ImageAttributes
-        DemAttributes.SetColorMatrix(DemColorMatrix)
+        Dim alphaAttributes As New ImageAttributes
+        alphaAttributes.SetColorMatrix(alphaMatrix)
 
         Dim g As Graphics = picBox.CreateGraphics()
         Try
             ' The whole source bitmap is scaled into rect.
             g.DrawImage(newPicture, rect, 0, 0, _
              newPicture.Width, newPicture.Height, _
-             GraphicsUnit.Pixel, DemAttributes)
+             GraphicsUnit.Pixel, alphaAttributes)
         Catch ex As Exception
 
         Finally
             g.Dispose()
-            DemAttributes.Dispose()
+            alphaAttributes.Dispose()
         End Try
 
         Return True
