@@ -28,7 +28,7 @@ Public Class frmMain
     ''' Startup order matters. The language must be known before the year check and the wait texts,
     ''' and the first-run path (Inst) restarts before any picture download.
     ''' </summary>
-    Private Sub MyApplication_Startup1()
+    Private Sub MyApplication_Startup()
 
         Dim strVerbindungsfehler As String = "Die Internetverbindung zum Downloaden der Kalenderbilder kann nicht hergestellt werden" + vbCrLf + vbCrLf + _
                                "Stellen Sie eine Internetverbindung her und starten Sie den Adventskalender danach erneut"
@@ -498,12 +498,12 @@ Public Class frmMain
 
         ' Windows paths ignore case, so this folder and the "NORSANIA" folder below are the same
         ' directory.
-        Dim Directory11 As String = LW & "Norsania"
-        If My.Computer.FileSystem.DirectoryExists(Directory11) = True Then
+        Dim Directory1 As String = LW & "Norsania"
+        If My.Computer.FileSystem.DirectoryExists(Directory1) = True Then
 
         Else
             Try
-                My.Computer.FileSystem.CreateDirectory(Directory11)
+                My.Computer.FileSystem.CreateDirectory(Directory1)
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
@@ -2177,7 +2177,7 @@ Public Class frmMain
     ''' startup sets.
     ''' </summary>
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        MyApplication_Startup1()
+        MyApplication_Startup()
         MenuItemInitialize()
         PicAdKal = New clsPicAdKal
         Controls.Add(PicAdKal)
