@@ -38,7 +38,8 @@ Public Class frmMain
 
         fileExtension = ".jpg"
 
-        Dim Inst As String = "0"
+        ' Inst is a String, so this stores "0".
+        Dim Inst As String = CInt(0)
 
         strKalenderStammverzeichnis = Get_Str_Value("Software\NORSANIA\Adventskalender", "Startpath")
         ' An empty result covers both a missing value and any registry failure, because
